@@ -44,7 +44,7 @@ Module mbas_ExcelOutputTest
     Public Const gcst_strHelpPath As String = "http://homepage.example/help/putS2E_1_0/help_frame.html"
     Public g_blnReLogon As Boolean
     Public g_strPath As String
-    Public g_strOpenFileName As String
+    Public g_strOpenFileName As String = ""
 
     ' タイトル設定処理
     Public Sub gsub_setTitle(ByVal objForm As Form, _
