@@ -73,11 +73,17 @@ Public Class clsGetDataMsSQL
         Dim intRet As Integer
         Dim strConnect As String
 
-        ' Always uses SQL login here, even when the user ID is blank, unlike gfnc_odsGetData.
-        strConnect = "Server=" & g_strSVR & ";"
-        strConnect = strConnect & "User ID=" & g_strUID & ";"
-        strConnect = strConnect & "Password=" & g_strPWD & ";"
-        strConnect = strConnect & "Initial Catalog=" & g_strDBN
+        ' gfnc_odsGetData と同じく、ユーザーIDが空の時は Windows 認証
+        If Trim(g_strUID) = "" Then
+            strConnect = "Server=" & g_strSVR & ";"
+            strConnect = strConnect & "integrated security=SSPI;"
+            strConnect = strConnect & "initial catalog =" & g_strDBN
+        Else
+            strConnect = "Server=" & g_strSVR & ";"
+            strConnect = strConnect & "User ID=" & g_strUID & ";"
+            strConnect = strConnect & "Password=" & g_strPWD & ";"
+            strConnect = strConnect & "Initial Catalog=" & g_strDBN
+        End If
         'コネクションオープン
         conn = New SqlConnection(strConnect)
         conn.Open()
