@@ -101,12 +101,21 @@ Public Class frmSql
 
     ' ヘルプ
     Private Sub mnuHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHelp.Click
-        Process.Start(gcst_strHelpPath)
+        Call msub_openBrowser(gcst_strHelpPath)
     End Sub
 
     ' ホームページ
     Private Sub mnuHomePage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHomePage.Click
-        Process.Start(gcst_strHomePage)
+        Call msub_openBrowser(gcst_strHomePage)
+    End Sub
+
+    ' ブラウザで開く（Mono の Process.Start は URL を開けないため xdg-open に渡す）
+    Private Sub msub_openBrowser(ByVal strUrl As String)
+        Try
+            Process.Start(strUrl)
+        Catch ex As System.ComponentModel.Win32Exception
+            Process.Start("xdg-open", strUrl)
+        End Try
     End Sub
 
     ' バージョン履歴

@@ -31,6 +31,24 @@ Public Class QueryWindowTests
         Assert.False(shown.Single().Visible)
     End Sub
 
+    ' xdg-open hands the address to $BROWSER, here a script that writes it to a file.
+    <Fact>
+    Public Sub HelpAndHomePageOpenInTheBrowser()
+        Dim strDir As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName
+        IO.File.WriteAllText(strDir & "/browser", "#!/bin/sh" & vbLf & "echo ""$1"" >> " & strDir & "/opened" & vbLf)
+        Process.Start("chmod", "+x " & strDir & "/browser").WaitForExit()
+        Environment.SetEnvironmentVariable("BROWSER", strDir & "/browser")
+        m_frmSql.mnuHelp.PerformClick()
+        m_frmSql.mnuHomePage.PerformClick()
+        Dim opened As String() = {}
+        For i As Integer = 1 To 100
+            If IO.File.Exists(strDir & "/opened") Then opened = IO.File.ReadAllLines(strDir & "/opened")
+            If opened.Length = 2 Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        Assert.Equal({gcst_strHelpPath, gcst_strHomePage}, opened.OrderByDescending(Function(s) s.Length))
+    End Sub
+
     <Fact>
     Public Sub TitleShowsFileNameOrUntitledAndEditing()
         Dim frm As New Form
