@@ -46,4 +46,15 @@ Public Class QueryTests
         g_strSVR = "localhost,1"
         Assert.Single(MessagesOf(Sub() m_frmSql.mnuExecute.PerformClick()))
     End Sub
+
+    ' A blank user name means Windows login for both: it cannot succeed here, but it must not be sent as user ''.
+    <Fact>
+    Public Sub BlankUserUsesWindowsLoginForQueriesAndStatements()
+        g_strUID = " "
+        Dim objData As New clsGetDataMsSQL
+        Dim exStatement As Exception = Assert.ThrowsAny(Of Exception)(Sub() objData.gfnc_intRepData("CREATE TABLE t (a)"))
+        Dim exQuery As Exception = Assert.ThrowsAny(Of Exception)(Sub() objData.gfnc_odsGetData("SELECT 1", False))
+        Assert.DoesNotContain("Login failed", exStatement.Message)
+        Assert.DoesNotContain("Login failed", exQuery.Message)
+    End Sub
 End Class
