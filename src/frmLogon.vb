@@ -1,7 +1,7 @@
 Imports Microsoft.Win32
 Public Class frmLogon
     Dim RegKey As Microsoft.Win32.RegistryKey = _
-             Registry.LocalMachine.CreateSubKey("Software\App")
+             Registry.CurrentUser.CreateSubKey("Software\App")
     Public Shared Function GetAppPath() As String
         Return System.IO.Path.GetDirectoryName( _
             System.Reflection.Assembly.GetExecutingAssembly().Location)

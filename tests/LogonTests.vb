@@ -17,7 +17,7 @@ Public Class LogonTests
         frm.cmdLogon.PerformClick()
         Assert.True(frm.IsDisposed)
         Assert.Equal("(無題) - SQL Query [ tester@db1:localhost ]", OpenFormsOf(Of frmSql)().Single().Text)
-        Dim key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\App")
+        Dim key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\App")
         Assert.Equal({"tester", "db1", "localhost"}, {key.GetValue("strUID_MsSql"), key.GetValue("strDBN_MsSql"), key.GetValue("strSVR_MsSql")})
     End Sub
 
