@@ -87,13 +87,17 @@ Public Class clsGetDataMsSQL
         'コネクションオープン
         conn = New SqlConnection(strConnect)
         conn.Open()
-        'コマンド発行
-        cmd = New SqlCommand(strSQL, conn)
-        ' Errors from Open or from running the statement reach the caller.
-        intRet = cmd.ExecuteNonQuery
-        cmd.Connection.Close()
-        'クロースオーバー
-        conn.Close()
+        Try
+            'コマンド発行
+            cmd = New SqlCommand(strSQL, conn)
+            ' Errors from Open or from running the statement reach the caller; the connection is
+            ' closed either way.
+            intRet = cmd.ExecuteNonQuery
+            cmd.Connection.Close()
+        Finally
+            'クロースオーバー
+            conn.Close()
+        End Try
 
         Return (intRet)
 
