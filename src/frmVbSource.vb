@@ -21,10 +21,12 @@ Public Class frmVbSource
     ' 初期表示
     Private Sub msub_setFormInit()
         ' g_intFontSize must be above zero or the Font constructor throws; one shared font keeps
-        ' the ruler columns aligned with the source text.
+        ' the ruler columns aligned with the source text. The previous font is released.
+        Dim fntOld As Font = txtSource.Font
         txtSource.Font = New Font("ＭＳ ゴシック", g_intFontSize, FontStyle.Regular)
-        lblGauge.Font = New Font("ＭＳ ゴシック", g_intFontSize, FontStyle.Regular)
-        lblFigure.Font = New Font("ＭＳ ゴシック", g_intFontSize, FontStyle.Regular)
+        lblGauge.Font = txtSource.Font
+        lblFigure.Font = txtSource.Font
+        fntOld.Dispose()
 
         lblFigure.Top = 2
         ' Fonts are set first because the auto-sized labels take their heights from them.
