@@ -66,7 +66,7 @@ Public Class frmLogon
         End If
         ' Defaults are used when no setting is saved.
         If RegKey.GetValue("intRowMax_MsSql") = Nothing Then
-            g_intRowMax = 65535
+            g_intRowMax = gcst_intRowMax
         Else
             g_intRowMax = RegKey.GetValue("intRowMax_MsSql")
         End If
