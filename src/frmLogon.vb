@@ -95,11 +95,9 @@ Public Class frmLogon
             End If
             Exit Sub
         End If
-        Dim myTmp As String
-        myTmp = strCmdLine
         ' Launch arguments take the form user/password@database:server. The server is taken only
         ' when there is exactly one colon; otherwise the server box keeps its value.
-        Dim myAryF() As String = myTmp.Split(CChar(":"))
+        Dim myAryF() As String = strCmdLine.Split(CChar(":"))
         If myAryF.Length = 2 Then
             txtSVR.Text = myAryF(1)
         End If
