@@ -97,13 +97,13 @@ Public Class frmLogon
         End If
         ' Launch arguments take the form user/password@database:server. The server is taken only
         ' when there is exactly one colon; otherwise the server box keeps its value.
-        Dim myAryF() As String = strCmdLine.Split(CChar(":"))
-        If myAryF.Length = 2 Then
-            txtSVR.Text = myAryF(1)
+        Dim myAryUserSVR() As String = strCmdLine.Split(CChar(":"))
+        If myAryUserSVR.Length = 2 Then
+            txtSVR.Text = myAryUserSVR(1)
         End If
         ' Without exactly one "@", the whole left part is the database name, and user and password
         ' are cleared.
-        Dim myAryUserDBN() As String = myAryF(0).Split(CChar("@"))
+        Dim myAryUserDBN() As String = myAryUserSVR(0).Split(CChar("@"))
         If myAryUserDBN.Length = 2 Then
             txtDBN.Text = myAryUserDBN(1)
             Dim myAryUserPWD() As String = myAryUserDBN(0).Split(CChar("/"))
