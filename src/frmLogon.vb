@@ -6,7 +6,7 @@ Public Class frmLogon
         Return System.IO.Path.GetDirectoryName( _
             System.Reflection.Assembly.GetExecutingAssembly().Location)
     End Function
-    Private Sub cmdLogin_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdLogon.Click
+    Private Sub cmdLogon_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdLogon.Click
         If msub_chkConnectString() = True Then
             frmSql.Show()
             Me.Close()
