@@ -93,7 +93,6 @@ Public Class clsGetDataMsSQL
             ' Errors from Open or from running the statement reach the caller; the connection is
             ' closed either way.
             intRet = cmd.ExecuteNonQuery
-            cmd.Connection.Close()
         Finally
             'クロースオーバー
             conn.Close()
